@@ -78,7 +78,7 @@ Public Class Form1
             Dim indexer, entrytotal, entryfile As Integer
             ' The settings are one line: the port name before the first comma, the baud rate
             ' after it.
-            myfile = "\Program Files\GPSCFG\gpspedorunner.csv"
+            myfile = "\Program Files\GPSCFG\gpspedorunner.cfg"
             Sr = New StreamReader(myfile)
             settings_buffer = Sr.ReadToEnd
             Sr.Close()
@@ -329,17 +329,17 @@ Public Class Form1
                     End If
                 End If
             End If
+            ' These checks run after the sentence is read, so their message replaces the
+            ' sentence shown above; a failed read shows the error text below instead.
+            If CDbl(GPSSentence(7)) > 0 AndAlso CDbl(GPSSentence(8)) < 4 Then
+                StatusBox.Text = "Less than 4 satellites used for Global Fix. Poor Quality GPS Data"
+            End If
+            If CDbl(GPSSentence(7)) = 0 Then
+                StatusBox.Text = "GPS Quality is invalid"
+            End If
         Catch
             StatusBox.Text = "ERROR, GPS may not be connected or wrong PORT selected!"
         End Try
-        ' These checks run after the Try, so their message replaces the sentence or error text
-        ' shown above.
-        If CDbl(GPSSentence(7)) > 0 AndAlso CDbl(GPSSentence(8)) < 4 Then
-            StatusBox.Text = "Less than 4 satellites used for Global Fix. Poor Quality GPS Data"
-        End If
-        If CDbl(GPSSentence(7)) = 0 Then
-            StatusBox.Text = "GPS Quality is invalid"
-        End If
     End Sub
     ''' <summary>
     ''' Same GGA read as GetGPS, but messages go to message boxes and the position is parsed
