@@ -402,6 +402,7 @@ Partial Class Form1
         '
         Me.GPSPort.BaudRate = 4800
         Me.GPSPort.PortName = "COM4"
+        Me.GPSPort.ReadTimeout = 2000
         '
         'StatusBox
         '

@@ -301,7 +301,7 @@ Public Class Form1
 
                 ' The position is taken only with a non-zero fix quality and more than 3
                 ' satellites; otherwise the last coordinates stay.
-                If CDbl(GPSSentence(7)) > 0 AndAlso CDbl(GPSSentence(8)) > 3 Then
+                If Val(GPSSentence(7)) > 0 AndAlso Val(GPSSentence(8)) > 3 Then
                     GPSChars = GPSSentence(3)
                     ' The field is ddmm.mmmm: all but the last two digits before the point are
                     ' degrees. "4807.038" gives "48" and "07.038", so 48 + 7.038 / 60 =
@@ -331,10 +331,10 @@ Public Class Form1
             End If
             ' These checks run after the sentence is read, so their message replaces the
             ' sentence shown above; a failed read shows the error text below instead.
-            If CDbl(GPSSentence(7)) > 0 AndAlso CDbl(GPSSentence(8)) < 4 Then
+            If Val(GPSSentence(7)) > 0 AndAlso Val(GPSSentence(8)) < 4 Then
                 StatusBox.Text = "Less than 4 satellites used for Global Fix. Poor Quality GPS Data"
             End If
-            If CDbl(GPSSentence(7)) = 0 Then
+            If Val(GPSSentence(7)) = 0 Then
                 StatusBox.Text = "GPS Quality is invalid"
             End If
         Catch
@@ -554,7 +554,7 @@ Public Class Form1
         ' starts from a usable fix; the timer is blocked meanwhile.
         If hundsec = 0 AndAlso sec = 0 AndAlso min = 0 AndAlso hour = 0 Then
             If GPSmnu.Enabled = True Then
-                While Not (gargelly > 30 Or CDbl(GPSSentence(8)) > 3)
+                While Not (gargelly > 30 Or Val(GPSSentence(8)) > 3)
                     gargelly = gargelly + 1
                     Gps_Proc()
                 End While
@@ -572,14 +572,14 @@ Public Class Form1
                     Dim tempsecondials As Integer
                     ' DateAndTime.Timer is seconds since midnight, so the difference is how
                     ' long the blocking serial read took. CInt rounds: a 2.6 second read makes
-                    ' this step add 3 to sec, and under half a second adds 1.
+                    ' this step add 3 to sec, and under half a second adds nothing.
                     Stimer = DateAndTime.Timer
                     Gps_Proc()
                     Etimer = DateAndTime.Timer
                     tempsecondials = 0
                     tempsecondials = CInt(Etimer - Stimer)
                     If tempsecondials = 0 Then
-                        sec = sec + 1
+
                     Else
                         sec = CInt(sec + Etimer - Stimer) 'adjust for time spent doing actual calculations and taking measurements
                     End If
@@ -751,7 +751,7 @@ Public Class Form1
         CalBurned.Text = Decimal.Round(CDec(weight * energy * (Val(Label5.Text) + (Val(Label3.Text) + Val(Label4.Text) / 60) / 60)), 0)
     End Sub
     ''' <summary>
-    ''' Calories from the average pace, the weight as typed in WeightBox and the elapsed hours.
+    ''' Calories from the average pace, the weight in pounds and the elapsed hours.
     ''' </summary>
     Private Sub DoCals()
         Dim momentum As Double
@@ -768,13 +768,13 @@ Public Class Form1
             momentum_energy_adjust = momentum * 0.07
             momentum_energy_adjust = 1 - momentum_energy_adjust
             energy = 0.612076 * momentum_energy_adjust
-            calories_burned = (energy) * pace * Val(WeightBox.Text) * totaltimeinhrs
+            calories_burned = (energy) * pace * weight * totaltimeinhrs
         End If
         ' Overlaps the block above for paces above 4 and below 5 and runs after it, so any
         ' pace above 4 ends up with the flat factor.
         If pace > 4 And Bicyclingmnu.Checked = False Then
             energy = 0.726154
-            calories_burned = (energy) * pace * Val(WeightBox.Text) * totaltimeinhrs
+            calories_burned = (energy) * pace * weight * totaltimeinhrs
         End If
         ' The factor falls 1.12% per unit of pace above 1. Pace 15: 0.174445 * (1 - 0.1568) =
         ' 0.1471, so 150 lb for one hour gives 0.1471 * 15 * 150 = 331 calories.
@@ -786,7 +786,7 @@ Public Class Form1
             momentum_energy_adjust = momentum * 0.0112
             momentum_energy_adjust = 1 - momentum_energy_adjust
             energy = 0.174445 * momentum_energy_adjust
-            calories_burned = (energy) * pace * Val(WeightBox.Text) * totaltimeinhrs
+            calories_burned = (energy) * pace * weight * totaltimeinhrs
         End If
         CalBurned.Text = Math.Round(calories_burned, 0)
     End Sub

@@ -42,7 +42,13 @@ Public Class RuleTests
         s.Run(Sub()
                   s.Call("GetGPS")
                   Assert.Equal("ERROR, GPS may not be connected or wrong PORT selected!", s.Form.StatusBox.Text)
-                  s.StartReceiver("COM4", JobTests.Gga("4807.0380,N", quality:="0", satellites:="00"))
+                  s.StartReceiver("COM4")
+                  s.Call("GetGPS")
+                  Assert.Equal("ERROR, GPS may not be connected or wrong PORT selected!", s.Form.StatusBox.Text)
+                  s.Send(JobTests.Gga("4807.0380,N", quality:="0", satellites:="00"))
+                  s.Call("GetGPS")
+                  Assert.Equal("GPS Quality is invalid", s.Form.StatusBox.Text)
+                  s.Send(JobTests.Gga(",", ",", quality:="", satellites:=""))
                   s.Call("GetGPS")
                   Assert.Equal("GPS Quality is invalid", s.Form.StatusBox.Text)
                   s.Send(JobTests.Gga("4807.0500,N", satellites:="03"))
@@ -55,11 +61,13 @@ Public Class RuleTests
     <Fact>
     Public Sub FirstTick_WaitsForMoreThanThreeSatellites()
         Dim s As New Session()
-        s.StartReceiver("COM4", JobTests.Gga("4807.0380,N", satellites:="03"))
+        s.StartReceiver("COM4", JobTests.Gga(",", ",", quality:="0", satellites:=""))
         s.Run(Sub()
                   s.Form.GPSTogglemnu.PerformClick()
                   Threading.Tasks.Task.Run(Sub()
-                                               Threading.Thread.Sleep(2500)
+                                               Threading.Thread.Sleep(1200)
+                                               s.Send(JobTests.Gga("4807.0380,N", satellites:="03"))
+                                               Threading.Thread.Sleep(1000)
                                                s.Send(JobTests.Gga("4807.0500,N"))
                                            End Sub)
                   s.Call("Timer1_Tick")
@@ -115,6 +123,10 @@ Public Class RuleTests
                   s("pace") = 15.0
                   s.Call("DoCals")
                   Assert.Equal("331", s.Form.CalBurned.Text)
+                  s.Form.MenuItem3.PerformClick()
+                  s.Form.WeightBox.Text = "68"
+                  s.Call("DoCals")
+                  Assert.Equal("331", s.Form.CalBurned.Text)
               End Sub)
     End Sub
 
@@ -127,6 +139,12 @@ Public Class RuleTests
                   s("hundsec") = 99
                   s.Call("Timer1_Tick")
                   Assert.Equal({"1", "0", "0", "0"}, {s.Form.Label5.Text, s.Form.Label3.Text, s.Form.Label4.Text, s.Form.Label2.Text})
+                  s.Form.GPSTogglemnu.PerformClick()
+                  s("sec") = 10
+                  s("gpstimer") = 4
+                  s("hundsec") = 99
+                  s.Call("Timer1_Tick")
+                  Assert.Equal("11", s.Form.Label4.Text)
               End Sub)
     End Sub
 End Class
