@@ -75,7 +75,7 @@ Partial Class Form1
     Friend WithEvents SpeedLabel As System.Windows.Forms.Label
     Friend WithEvents Splitter1 As System.Windows.Forms.Splitter
     Friend WithEvents DistanceLabel As System.Windows.Forms.Label
-    Friend WithEvents Support As System.Windows.Forms.TabControl
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
     Friend WithEvents MenuItem9 As System.Windows.Forms.MenuItem
     Friend WithEvents mnubaud0 As System.Windows.Forms.MenuItem
     'NOTE: The following procedure is required by the Windows Form Designer
@@ -146,12 +146,12 @@ Partial Class Form1
         Me.SpeedLabel = New System.Windows.Forms.Label()
         Me.Splitter1 = New System.Windows.Forms.Splitter()
         Me.DistanceLabel = New System.Windows.Forms.Label()
-        Me.Support = New System.Windows.Forms.TabControl()
+        Me.TabControl1 = New System.Windows.Forms.TabControl()
         Me.mnubaud0 = New System.Windows.Forms.MenuItem()
         Me.TabPage3.SuspendLayout()
         Me.TabPage2.SuspendLayout()
         Me.TabPage1.SuspendLayout()
-        Me.Support.SuspendLayout()
+        Me.TabControl1.SuspendLayout()
         Me.SuspendLayout()
         '
         'mainMenu1
@@ -608,17 +608,17 @@ Partial Class Form1
         Me.DistanceLabel.Text = "Distance"
         Me.DistanceLabel.TextAlign = System.Drawing.ContentAlignment.TopCenter
         '
-        'Support
+        'TabControl1
         '
-        Me.Support.Controls.Add(Me.TabPage1)
-        Me.Support.Controls.Add(Me.TabPage2)
-        Me.Support.Controls.Add(Me.TabPage3)
-        Me.Support.Dock = System.Windows.Forms.DockStyle.Bottom
-        Me.Support.Location = New System.Drawing.Point(0, 133)
-        Me.Support.Name = "Support"
-        Me.Support.SelectedIndex = 0
-        Me.Support.Size = New System.Drawing.Size(240, 135)
-        Me.Support.TabIndex = 11
+        Me.TabControl1.Controls.Add(Me.TabPage1)
+        Me.TabControl1.Controls.Add(Me.TabPage2)
+        Me.TabControl1.Controls.Add(Me.TabPage3)
+        Me.TabControl1.Dock = System.Windows.Forms.DockStyle.Bottom
+        Me.TabControl1.Location = New System.Drawing.Point(0, 133)
+        Me.TabControl1.Name = "TabControl1"
+        Me.TabControl1.SelectedIndex = 0
+        Me.TabControl1.Size = New System.Drawing.Size(240, 135)
+        Me.TabControl1.TabIndex = 11
         '
         'mnubaud0
         '
@@ -632,7 +632,7 @@ Partial Class Form1
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer), CType(CType(224, Byte), Integer))
         Me.ClientSize = New System.Drawing.Size(240, 268)
         Me.Controls.Add(Me.StatusBox)
-        Me.Controls.Add(Me.Support)
+        Me.Controls.Add(Me.TabControl1)
         Me.Controls.Add(Me.Label11)
         Me.Controls.Add(Me.Label10)
         Me.Controls.Add(Me.Label9)
@@ -651,7 +651,7 @@ Partial Class Form1
         Me.TabPage3.ResumeLayout(False)
         Me.TabPage2.ResumeLayout(False)
         Me.TabPage1.ResumeLayout(False)
-        Me.Support.ResumeLayout(False)
+        Me.TabControl1.ResumeLayout(False)
         Me.ResumeLayout(False)
 
     End Sub

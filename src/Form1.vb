@@ -546,16 +546,16 @@ Public Class Form1
         End Try
     End Sub
     Private Sub Timer1_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Dim gargelly As Integer
-        gargelly = 0
+        Dim fix_attempts As Integer
+        fix_attempts = 0
 
         ' True only on the first tick, since the counters are never reset. In GPS mode it
         ' reads up to 31 sentences, stopping once one has more than 3 satellites, so distance
         ' starts from a usable fix; the timer is blocked meanwhile.
         If hundsec = 0 AndAlso sec = 0 AndAlso min = 0 AndAlso hour = 0 Then
             If GPSmnu.Enabled = True Then
-                While Not (gargelly > 30 Or Val(GPSSentence(8)) > 3)
-                    gargelly = gargelly + 1
+                While Not (fix_attempts > 30 Or Val(GPSSentence(8)) > 3)
+                    fix_attempts = fix_attempts + 1
                     Gps_Proc()
                 End While
             End If
@@ -569,16 +569,16 @@ Public Class Form1
                 gpstimer = 0
                 If GPSmnu.Enabled = True Then
                     Dim Stimer, Etimer As Double
-                    Dim tempsecondials As Integer
+                    Dim read_seconds As Integer
                     ' DateAndTime.Timer is seconds since midnight, so the difference is how
                     ' long the blocking serial read took. CInt rounds: a 2.6 second read makes
                     ' this step add 3 to sec, and under half a second adds nothing.
                     Stimer = DateAndTime.Timer
                     Gps_Proc()
                     Etimer = DateAndTime.Timer
-                    tempsecondials = 0
-                    tempsecondials = CInt(Etimer - Stimer)
-                    If tempsecondials = 0 Then
+                    read_seconds = 0
+                    read_seconds = CInt(Etimer - Stimer)
+                    If read_seconds = 0 Then
 
                     Else
                         sec = CInt(sec + Etimer - Stimer) 'adjust for time spent doing actual calculations and taking measurements
@@ -790,7 +790,7 @@ Public Class Form1
         End If
         CalBurned.Text = Math.Round(calories_burned, 0)
     End Sub
-    Private Sub MenuItem14_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GPSTogglemnu.Click
+    Private Sub GPSTogglemnu_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles GPSTogglemnu.Click
         ' GPSmnu.Enabled is the GPS-mode flag read by Timer1_Tick. It starts disabled, so the
         ' stopwatch begins without GPS.
         GPSmnu.Enabled = Not GPSmnu.Enabled
