@@ -53,8 +53,6 @@ Public Class Form1
     ''' </summary>
     Dim gpstimer As Integer = 0
     Dim GPS As Boolean = True
-    Dim tempdouble As Double
-    Dim tempinteger As Integer
     ''' <summary>
     ''' Distance of the latest GPS step. Current_Speed reads it after GetDistance has set it.
     ''' </summary>
@@ -66,7 +64,6 @@ Public Class Form1
 
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
-            Dim foundlocation = 0
             MsgBox("Welcome to the GPSPedRunner" & Chr(13) & "Calorie Burn Estimator" & Chr(13) & _
             Chr(13) & "Programmed by" & Chr(13) & "Dana Whitfield" & Chr(13) & Chr(13) & _
             "http://www.pedometer-tools.example/site/software.htm")
@@ -74,8 +71,8 @@ Public Class Form1
 
             Dim settings_buffer As String
             Dim Sr As StreamReader
-            Dim myfile, earthy, xbaud As String
-            Dim indexer, entrytotal, entryfile As Integer
+            Dim myfile As String
+            Dim indexer As Integer
             ' The settings are one line: the port name before the first comma, the baud rate
             ' after it.
             myfile = "\Program Files\GPSCFG\gpspedorunner.cfg"
@@ -234,14 +231,8 @@ Public Class Form1
     ''' position stays.
     ''' </summary>
     Private Sub GetGPS()
-        Dim deg, degrees, minutes As Double
-        Dim index, starttime As Integer
-        index = 0
-        degrees = 0.0
-        minutes = 0.0
         Dim GPSChars, latdeg, latmin, longdeg, longmin As String
-        Dim tempint, tempint2, timeleft, GPScycles As Integer
-        GPScycles = 0
+        Dim tempint, tempint2, GPScycles As Integer
         Try
             If GPSPort.IsOpen = False Then
                 GPSPort.Open()
@@ -263,7 +254,6 @@ Public Class Form1
                     GPScycles = GPScycles + 1
                 End While
 
-                tempint = 1
                 For tempint = 1 To 5
                     GPSChars = GPSChars & Chr(GPSPort.ReadChar)
                 Next
@@ -274,14 +264,12 @@ Public Class Form1
             ' them; with fewer, IndexOf returns -1, Substring throws and the Catch shows the
             ' connection message.
             If GPScycles < 3301 Then
-                tempint = 1
                 For tempint = 1 To 66
                     GPSChars = GPSChars & Chr(GPSPort.ReadChar)
                 Next
                 StatusBox.Text = (GPSChars)
 
                 '------start_parse_routine
-                tempint = 1
                 ' Splits off 14 comma-separated fields into GPSSentence(1) to GPSSentence(14);
                 ' the first is "$GPGGA" itself.
                 For tempint = 1 To 14
@@ -346,14 +334,8 @@ Public Class Form1
     ''' without the fix-quality check.
     ''' </summary>
     Private Sub GetSpeedGPS()
-        Dim deg, degrees, minutes As Double
-        Dim index, starttime As Integer
-        index = 0
-        degrees = 0.0
-        minutes = 0.0
         Dim GPSChars, latdeg, latmin, longdeg, longmin As String
-        Dim tempint, tempint2, timeleft, GPScycles As Integer
-        GPScycles = 0
+        Dim tempint, tempint2, GPScycles As Integer
         Try
             If GPSPort.IsOpen = False Then
                 GPSPort.Open()
@@ -370,7 +352,6 @@ Public Class Form1
                     GPScycles = GPScycles + 1
                 End While
 
-                tempint = 1
                 For tempint = 1 To 5
                     GPSChars = GPSChars & Chr(GPSPort.ReadChar)
                 Next
@@ -378,12 +359,10 @@ Public Class Form1
                 GPScycles = GPScycles + 1
             End While
             If GPScycles < 3301 Then
-                tempint = 1
                 For tempint = 1 To 66
                     GPSChars = GPSChars & Chr(GPSPort.ReadChar)
                 Next
                 '------start_parse_routine
-                tempint = 1
                 For tempint = 1 To 14
                     tempint2 = GPSChars.IndexOf(",")
                     GPSSentence(tempint) = GPSChars.Substring(0, tempint2)
@@ -430,14 +409,8 @@ Public Class Form1
     ''' sentence.
     ''' </summary>
     Private Sub GetHeadingGPS()
-        Dim deg, degrees, minutes As Double
-        Dim index, starttime As Integer
-        index = 0
-        degrees = 0.0
-        minutes = 0.0
         Dim GPSChars, latdeg, latmin, longdeg, longmin As String
-        Dim tempint, tempint2, timeleft, GPScycles As Integer
-        GPScycles = 0
+        Dim tempint, tempint2, GPScycles As Integer
         Try
             If GPSPort.IsOpen = False Then
                 GPSPort.Open()
@@ -454,7 +427,6 @@ Public Class Form1
                     GPScycles = GPScycles + 1
                 End While
 
-                tempint = 1
                 For tempint = 1 To 5
                     GPSChars = GPSChars & Chr(GPSPort.ReadChar)
                 Next
@@ -462,12 +434,10 @@ Public Class Form1
                 GPScycles = GPScycles + 1
             End While
             If GPScycles < 3301 Then
-                tempint = 1
                 For tempint = 1 To 66
                     GPSChars = GPSChars & Chr(GPSPort.ReadChar)
                 Next
                 '------start_parse_routine
-                tempint = 1
                 For tempint = 1 To 14
                     tempint2 = GPSChars.IndexOf(",")
                     GPSSentence(tempint) = GPSChars.Substring(0, tempint2)
@@ -576,7 +546,6 @@ Public Class Form1
                     Stimer = DateAndTime.Timer
                     Gps_Proc()
                     Etimer = DateAndTime.Timer
-                    read_seconds = 0
                     read_seconds = CInt(Etimer - Stimer)
                     If read_seconds = 0 Then
 
@@ -600,10 +569,6 @@ Public Class Form1
                     ' Without GPS, calories come from elapsed time alone.
                     NoGPS()
                 End If
-                Try
-
-                Catch
-                End Try
             End If
             hundsec = 0
             sec = sec + 1
@@ -942,8 +907,6 @@ Public Class Form1
     ''' Writes one line "PORT,BAUD,EOF", such as "COM4,4800,EOF", replacing the file's contents.
     ''' </summary>
     Private Sub write_settings()
-        Dim ilike As Integer = 1
-        Dim datalog As String = ""
         Dim myfile As String
         myfile = "\Program Files\GPSCFG\gpspedorunner.cfg"
         Try
